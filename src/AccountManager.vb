@@ -56,7 +56,7 @@ Public Class AccountManager
     End Function
 
     <System.Reflection.Obfuscation(Feature:="stringencryption")> _
-    Function ReadData(ByVal querystring As String) As String
+    Function ReadData(ByVal querystring As String, ByVal ParamArray values() As Object) As String
         On Error GoTo errorhandler
         Dim MyConnection As OdbcConnection, readercn
         Dim MyCommand As OdbcCommand
@@ -67,6 +67,9 @@ Public Class AccountManager
         MyConnection = New OdbcConnection(strmysql)
         'Odbc Command
         MyCommand = New OdbcCommand(querystring, MyConnection)
+        For Each value As Object In values
+            MyCommand.Parameters.AddWithValue("", value)
+        Next
         MyConnection.Open()
         myReader = MyCommand.ExecuteReader
 

@@ -1,7 +1,7 @@
 Public Class PC2frm
     Dim connect As New AccountManager
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Me.Dispose()
+        connect.CloseApp()
 
     End Sub
 
