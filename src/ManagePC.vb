@@ -1,3 +1,3 @@
 Public Class ManagePC
-    Inherits System.Windows.Forms.Form
+
 End Class
