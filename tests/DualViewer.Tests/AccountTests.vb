@@ -7,19 +7,19 @@ Imports DualViewer.My
 
 Partial Public Class AccountTests
     Implements IDisposable
-    Protected connect As New AccountManager
+    Dim connect As New AccountManager
 
-    Protected Sub AddMember(Optional ByVal expire As Object = Nothing, Optional ByVal pc1 As Object = Nothing, Optional ByVal pc2 As Object = Nothing)
+    Sub AddMember(Optional ByVal expire As Object = Nothing, Optional ByVal pc1 As Object = Nothing, Optional ByVal pc2 As Object = Nothing)
         connect.ReadData("INSERT INTO members (login, password, firstname, lastname, expire, PC1, PC1name, PC2, PC2name) VALUES ('tester', MD5('secret'), 'John', 'Smith', ?, ?, 'Laptop', ?, 'Desktop')",
                          If(expire, DBNull.Value), If(pc1, DBNull.Value), If(pc2, DBNull.Value))
     End Sub
 
-    Protected Function Member(ByVal column As String) As String
+    Function Member(ByVal column As String) As String
         Return connect.ReadData("SELECT " & column & " FROM members WHERE login='tester'")
     End Function
 
     'Answers the next message box with result.
-    Protected Shared Sub Answer(ByVal result As DialogResult)
+    Shared Sub Answer(ByVal result As DialogResult)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
@@ -30,7 +30,7 @@ Partial Public Class AccountTests
         timer.Start()
     End Sub
 
-    Protected Shared Sub LogIn(ByVal password As String)
+    Shared Sub LogIn(ByVal password As String)
         MyProject.Forms.Form2.Show()
         MyProject.Forms.Form2.TextBox1.Text = "tester"
         MyProject.Forms.Form2.TextBox2.Text = password
