@@ -55,6 +55,9 @@ Public Class WindowNetworkHelper
         Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(struct_IPI))
         Marshal.StructureToPtr(struct_IPI, intptrStruct, True)
         Dim bool_Return As Boolean = InternetSetOption(IntPtr.Zero, INTERNET_OPTION_PROXY, intptrStruct, Marshal.SizeOf(struct_IPI))
+        Marshal.FreeHGlobal(struct_IPI.proxy)
+        Marshal.FreeHGlobal(struct_IPI.proxyBypass)
+        Marshal.FreeCoTaskMem(intptrStruct)
     End Sub
 
     Function isconnected() As Boolean
