@@ -166,11 +166,11 @@ errorhandler:
     End Sub
     Sub checkupgrade()
         Dim forcedversions, currentversions As Object
-        Dim installedversions As String
-        installedversions = My.Application.Info.Version.ToString()
+        Dim installedversions As Version
+        installedversions = My.Application.Info.Version
         forcedversions = ReadData("SELECT forced_version FROM info")
         currentversions = ReadData("SELECT current_version FROM info")
-        If Version.Parse(installedversions) < Version.Parse(forcedversions) Then
+        If installedversions < Version.Parse(forcedversions) Then
             Dim upgrademesg As MsgBoxResult = MessageBox.Show("Version " & forcedversions & " of Dual Viewer Available that must be downloaded to continue use.", "Dual Viewer", MessageBoxButtons.OKCancel)
             If upgrademesg = MsgBoxResult.Ok Then
                 System.Diagnostics.Process.Start("http:\\www.download-site.example/app/upgrade.php")
@@ -183,7 +183,7 @@ errorhandler:
             End If
         End If
 
-        If Version.Parse(installedversions) < Version.Parse(currentversions) Then
+        If installedversions < Version.Parse(currentversions) Then
             Dim upgrademesgopt As MsgBoxResult = MessageBox.Show("Dual Viewer version " & currentversions & " is now available. Would you like to upgrade?", "Dual Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1)
             If upgrademesgopt = MsgBoxResult.Yes Then
                 System.Diagnostics.Process.Start("http:\\www.download-site.example/app/upgrade.php")
