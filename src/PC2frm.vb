@@ -6,11 +6,8 @@ Public Class PC2frm
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim reply As String
-        Dim reply2 As String
-
-        reply = connect.ReadData("UPDATE members SET PC2='" & Replace(connect.LocalInfo.ToString, "'", "''") & "' WHERE login='" & Replace(AccountManager.user, "'", "''") & "'")
-        reply2 = connect.ReadData("UPDATE members SET PC2name='" & Replace(TextBox1.Text, "'", "''") & "' WHERE login='" & Replace(AccountManager.user, "'", "''") & "'")
+        connect.ReadData("UPDATE members SET PC2='" & Replace(connect.LocalInfo.ToString, "'", "''") & "' WHERE login='" & Replace(AccountManager.user, "'", "''") & "'")
+        connect.ReadData("UPDATE members SET PC2name='" & Replace(TextBox1.Text, "'", "''") & "' WHERE login='" & Replace(AccountManager.user, "'", "''") & "'")
 
         Me.Hide()
 

@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 
 Public Class WindowNetworkHelper
-    Private Declare Function SetWindowPos Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal hWndIntertAfter As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal uFlags As Integer) As Boolean
+    Private Declare Function SetWindowPos Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal uFlags As Integer) As Boolean
     Private Declare Function GetSystemMetrics Lib "user32.dll" (ByVal Which As Integer) As Integer
     Private Declare Auto Function InternetSetOption Lib "wininet.dll" (ByVal hInternet As IntPtr, ByVal dwOption As Integer, ByVal lpBuffer As IntPtr, ByVal lpdwBufferLength As Integer) As Boolean
 
@@ -54,7 +54,7 @@ Public Class WindowNetworkHelper
         struct_IPI.proxyBypass = Marshal.StringToHGlobalAnsi("local")
         Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(struct_IPI))
         Marshal.StructureToPtr(struct_IPI, intptrStruct, True)
-        Dim bool_Return As Boolean = InternetSetOption(IntPtr.Zero, INTERNET_OPTION_PROXY, intptrStruct, Marshal.SizeOf(struct_IPI))
+        InternetSetOption(IntPtr.Zero, INTERNET_OPTION_PROXY, intptrStruct, Marshal.SizeOf(struct_IPI))
         Marshal.FreeHGlobal(struct_IPI.proxy)
         Marshal.FreeHGlobal(struct_IPI.proxyBypass)
         Marshal.FreeCoTaskMem(intptrStruct)
