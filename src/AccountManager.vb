@@ -58,7 +58,7 @@ Public Class AccountManager
     <System.Reflection.Obfuscation(Feature:="stringencryption")> _
     Function ReadData(ByVal querystring As String, ByVal ParamArray values() As Object) As String
         On Error GoTo errorhandler
-        Dim MyConnection As OdbcConnection, readercn
+        Dim MyConnection As OdbcConnection, result
         Dim MyCommand As OdbcCommand
         Dim myReader As OdbcDataReader
         Dim strmysql As String
@@ -74,7 +74,7 @@ Public Class AccountManager
         myReader = MyCommand.ExecuteReader
 
         Do While myReader.Read()
-            readercn = myReader(0).ToString()
+            result = myReader(0).ToString()
         Loop
         myReader.Close()
 
@@ -82,7 +82,7 @@ Public Class AccountManager
             MyConnection.Dispose()
         End If
 
-        ReadData = readercn
+        ReadData = result
 
         Exit Function
 errorhandler:
@@ -165,13 +165,13 @@ errorhandler:
 
     End Sub
     Sub checkupgrade()
-        Dim forcedversions, currentversions As Object
-        Dim installedversions As Version
-        installedversions = My.Application.Info.Version
-        forcedversions = ReadData("SELECT forced_version FROM info")
-        currentversions = ReadData("SELECT current_version FROM info")
-        If installedversions < Version.Parse(forcedversions) Then
-            Dim upgrademesg As MsgBoxResult = MessageBox.Show("Version " & forcedversions & " of Dual Viewer Available that must be downloaded to continue use.", "Dual Viewer", MessageBoxButtons.OKCancel)
+        Dim forcedversion, currentversion As Object
+        Dim installedversion As Version
+        installedversion = My.Application.Info.Version
+        forcedversion = ReadData("SELECT forced_version FROM info")
+        currentversion = ReadData("SELECT current_version FROM info")
+        If installedversion < Version.Parse(forcedversion) Then
+            Dim upgrademesg As MsgBoxResult = MessageBox.Show("Version " & forcedversion & " of Dual Viewer Available that must be downloaded to continue use.", "Dual Viewer", MessageBoxButtons.OKCancel)
             If upgrademesg = MsgBoxResult.Ok Then
                 System.Diagnostics.Process.Start("http:\\www.download-site.example/app/upgrade.php")
                 CloseApp()
@@ -183,8 +183,8 @@ errorhandler:
             End If
         End If
 
-        If installedversions < Version.Parse(currentversions) Then
-            Dim upgrademesgopt As MsgBoxResult = MessageBox.Show("Dual Viewer version " & currentversions & " is now available. Would you like to upgrade?", "Dual Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1)
+        If installedversion < Version.Parse(currentversion) Then
+            Dim upgrademesgopt As MsgBoxResult = MessageBox.Show("Dual Viewer version " & currentversion & " is now available. Would you like to upgrade?", "Dual Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1)
             If upgrademesgopt = MsgBoxResult.Yes Then
                 System.Diagnostics.Process.Start("http:\\www.download-site.example/app/upgrade.php")
             End If
