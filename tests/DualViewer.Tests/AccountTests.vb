@@ -1,4 +1,3 @@
-Imports System.Linq
 Imports Microsoft.Win32
 Imports DualViewer
 Imports DualViewer.My
